@@ -56,6 +56,16 @@ Public Class FormAbout
 
     End Sub
 
+    Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+
+        Dim p As Process
+
+        p = New Process
+        p.StartInfo.FileName = evalumain.MIVOMEX3D_WEB_PAGE
+        p.Start()
+
+    End Sub
+
     Private Sub FormAbout_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
 
         Dim g As Graphics = e.Graphics

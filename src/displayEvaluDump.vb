@@ -450,8 +450,8 @@ Public Class DisplayEvaluDump
 			' User functions are checked before work expressions, and both share Respuesta. If
 			' a check throws, the message is shown, and the program still ends unless Cancel
 			' was returned.
-			evalumain._diskOper.checkMustSave(enumExpression.EXPR_USER_FUNCTION, _bWorkOnExpressions, ListBoxWorkPack, ListBoxUserFuncs, Respuesta, True)
-			evalumain._diskOper.checkMustSave(enumExpression.EXPR_WORK_EXPRESSION, _bWorkOnExpressions, ListBoxWorkPack, ListBoxUserFuncs, Respuesta, True)
+			evalumain._diskOper.checkMustSave(enumExpression.IS_USER_FUNCTION, _bWorkOnExpressions, ListBoxWorkPack, ListBoxUserFuncs, Respuesta, True)
+			evalumain._diskOper.checkMustSave(enumExpression.IS_WORK_EXPRESSION, _bWorkOnExpressions, ListBoxWorkPack, ListBoxUserFuncs, Respuesta, True)
 
 		Catch ex As Exception
 			MessageBox.Show(ex.Message, evalumain.MSG_TITLE)

@@ -278,6 +278,11 @@ Public Class WorkExpression
         End Try
     End Sub
 End Class
+Public Enum enumUserExpType
+    TYPE_NULL = 0
+    TYPE_CONSTANT = 1
+    TYPE_FUNCTION = 2
+End Enum
 Public Class UserExpression
     Private Enum enumExpPart
         EXP_PART_ID

@@ -1,0 +1,28 @@
+# Builds the rdxparser stand-in, the program and its tests; `make test` runs the tests, `make run`
+# starts the program as its users start it.
+CONFIG = Debug
+APP = src/bin/$(CONFIG)/net48
+TESTS = tests/bin/$(CONFIG)/net48
+STUB = stubs/rdxparser/librdxparser.so
+XUNIT = $(HOME)/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
+export LD_LIBRARY_PATH := $(CURDIR)/stubs/rdxparser:$(LD_LIBRARY_PATH)
+export MONO_IOMAP = all
+
+.PHONY: all build test run clean
+
+all: build
+
+$(STUB): stubs/rdxparser/rdxparser.c
+	gcc -std=gnu11 -Wall -O2 -shared -fPIC -o $@ $< -lgsl -lgslcblas -lm -lpthread
+
+build: $(STUB)
+	dotnet build tests/Evaludump.Tests.vbproj -c $(CONFIG) -nologo -v q
+
+test: build
+	xvfb-run -a mono $(XUNIT) $(TESTS)/Evaludump.Tests.dll -parallel none -noshadow
+
+run: build
+	mono $(APP)/Evaludump.exe
+
+clean:
+	rm -rf src/bin src/obj tests/bin tests/obj $(STUB)
