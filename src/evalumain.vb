@@ -61,12 +61,13 @@ Module evalumain
 
     ''' <summary>
     ''' Exceptions raised by the main form are shown here instead of propagating back to whoever
-    ''' invoked the delegate.
+    ''' invoked the delegate. The parser calls this from its own thread, so the form's handler is
+    ''' run on the form's thread.
     ''' </summary>
     Public Sub myCallbackEvaluator(ByVal error_code As Integer)
 
         Try
-            _mainForm.procEvaluatorCallback(error_code)
+            _mainForm.Invoke(New CallbackEvaluator(AddressOf _mainForm.procEvaluatorCallback), error_code)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
