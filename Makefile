@@ -18,8 +18,10 @@ $(STUB): stubs/rdxparser/rdxparser.c
 build: $(STUB)
 	dotnet build tests/Evaludump.Tests.vbproj -c $(CONFIG) -nologo -v q
 
+# Exit ends the process with End: a summary line is required, so a test that ends it early fails.
 test: build
-	xvfb-run -a mono $(XUNIT) $(TESTS)/Evaludump.Tests.dll -parallel none -noshadow
+	xvfb-run -a mono $(XUNIT) $(TESTS)/Evaludump.Tests.dll -parallel none -noshadow | tee $(TESTS)/result.txt
+	grep -q "Errors: 0, Failed: 0" $(TESTS)/result.txt
 
 run: build
 	mono $(APP)/Evaludump.exe

@@ -27,6 +27,7 @@ Public Class DiskOper
   Try                           ' Open Stream
    fd = New StreamWriter( file_name ) ' Write contents
    ' Each item is written on its own line, which matches the line split in loadFile.
+   fd.NewLine = ControlChars.NewLine
    For Each i In list_box.Items
     fd.WriteLine( i )
    Next
@@ -237,7 +238,7 @@ Public Class DiskOper
        If dialog_result = MsgBoxResult.Yes Then
         save( list_box_work ,
        _workExpressions.FileName , 
-       b_work_expression )
+       True )
       End If
      End If
     End If 
@@ -250,7 +251,7 @@ Public Class DiskOper
       If dialog_result = MsgBoxResult.Yes Then
        save( list_box_user , 
        _userExpressions.FileName , 
-       b_work_expression )
+       False )
       End If
      End If
     End If

@@ -100,3 +100,23 @@ Class Boxes
     End Sub
 
 End Class
+
+Module FileDialogs
+
+    ''' <summary>Types the path into an open file dialog and presses its Save or Open button.</summary>
+    Sub Choose(ByVal dialog As Form, ByVal path As String)
+        For Each c As Control In dialog.Controls
+            If c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = path
+        Next
+        For Each c As Control In dialog.Controls
+            If TypeOf c Is Button AndAlso (c.Text = "Save" OrElse c.Text = "Open") Then CType(c, Button).PerformClick()
+        Next
+    End Sub
+
+    Function TempFile(ByVal ParamArray lines() As String) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "evaludump-" & Guid.NewGuid().ToString("N") & ".txt")
+        If lines.Length > 0 Then IO.File.WriteAllText(path, String.Join(ControlChars.CrLf, lines) & ControlChars.CrLf)
+        Return path
+    End Function
+
+End Module
