@@ -5,14 +5,12 @@ Public Class EvaluationTests
         Dim form As DisplayEvaluDump = StartBehindCheck()
         form.TextBoxInputExpression.Text = "2*"
         form.TextBoxInputExpression.SelectionStart = 2
-        form.ListBoxBuiltInTypes.SelectedIndex = 0
-        form.ListBoxBuiltInFunc.SelectedIndex = form.ListBoxBuiltInFunc.Items.IndexOf("sin")
+        SelectNative(form, 0, "sin")
         Raise(form.ListBoxBuiltInFunc, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal("2*sin(", form.TextBoxInputExpression.Text)
         form.TextBoxInputExpression.Text = "1+"
         form.TextBoxInputExpression.SelectionStart = 2
-        form.ListBoxBuiltInTypes.SelectedIndex = 6
-        form.ListBoxBuiltInFunc.SelectedIndex = form.ListBoxBuiltInFunc.Items.IndexOf("PI")
+        SelectNative(form, 6, "PI")
         Raise(form.ListBoxBuiltInFunc, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal("1+PI", form.TextBoxInputExpression.Text)
     End Sub

@@ -14,7 +14,8 @@ Public Class OptionsTests
             Assert.Equal("Calcular", form.ButtonEvaluate.Text)
             Assert.Equal("Nueva", form.ButtonAddWorkFunc.Text)
             Assert.Equal("Trigonométrica", form.ListBoxBuiltInTypes.Items(0))
-            Assert.Equal("sin(x): Seno", DescriptionOf(form, 0, "sin"))
+            SelectNative(form, 0, "sin")
+            Assert.Equal("sin(x): Seno", form.LabelDescFunctions.Text)
 
             ' Cancel leaves the language as it is.
             boxes.OnDialog = Sub(f)
@@ -83,11 +84,5 @@ Public Class OptionsTests
         Raise(form.TBSimpsonE, "OnLostFocus", EventArgs.Empty)
         Assert.Equal("0.001", form.TBSimpsonE.Text)
     End Sub
-
-    Private Function DescriptionOf(ByVal form As DisplayEvaluDump, ByVal category As Integer, ByVal name As String) As String
-        form.ListBoxBuiltInTypes.SelectedIndex = category
-        form.ListBoxBuiltInFunc.SelectedIndex = form.ListBoxBuiltInFunc.Items.IndexOf(name)
-        Return form.LabelDescFunctions.Text
-    End Function
 
 End Class

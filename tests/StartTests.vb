@@ -23,8 +23,7 @@ Public Class StartTests
         Assert.Equal({"Trigonometric", "Hyperbolic", "Exponential", "Gamma", "Integral", "Others", "Constants"}, names.ToArray())
         Assert.Equal({22, 12, 7, 10, 12, 13, 13}, counts.ToArray())
 
-        form.ListBoxBuiltInTypes.SelectedIndex = 3
-        form.ListBoxBuiltInFunc.SelectedIndex = form.ListBoxBuiltInFunc.Items.IndexOf("gamma")
+        SelectNative(form, 3, "gamma")
         Assert.Equal("gamma(α): Gamma function Γ(α)", form.LabelDescFunctions.Text)
         form.ListBoxBuiltInTypes.SelectedIndex = 6
         Assert.Contains("PI", form.ListBoxBuiltInFunc.Items.Cast(Of String)())

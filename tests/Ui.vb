@@ -48,6 +48,12 @@ Module Ui
         Return True
     End Function
 
+    ''' <summary>Selects a native function or constant in its category.</summary>
+    Sub SelectNative(ByVal form As DisplayEvaluDump, ByVal category As Integer, ByVal name As String)
+        form.ListBoxBuiltInTypes.SelectedIndex = category
+        form.ListBoxBuiltInFunc.SelectedIndex = form.ListBoxBuiltInFunc.Items.IndexOf(name)
+    End Sub
+
     ''' <summary>Types an expression into the editor and presses New.</summary>
     Sub AddItem(ByVal form As DisplayEvaluDump, ByVal text As String)
         form.TextBoxInputExpression.Text = text
