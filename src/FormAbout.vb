@@ -52,7 +52,7 @@ Public Class FormAbout
         ' Starting a mailto: URI as a process lets the shell open the default mail client.
         p = New Process
         p.StartInfo.FileName = aeml
-        p.Start()
+        startUrl(p)
 
     End Sub
 
@@ -62,8 +62,17 @@ Public Class FormAbout
 
         p = New Process
         p.StartInfo.FileName = evalumain.MIVOMEX3D_WEB_PAGE
-        p.Start()
+        startUrl(p)
 
+    End Sub
+
+    Private Sub startUrl(ByVal p As Process)
+        ' Mono's shell execute does not open URLs; xdg-open hands them to the desktop.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            p.StartInfo.Arguments = """" & p.StartInfo.FileName & """"
+            p.StartInfo.FileName = "xdg-open"
+        End If
+        p.Start()
     End Sub
 
     Private Sub FormAbout_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint

@@ -32,21 +32,44 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
-    Sub AboutShowsItsTextsInTheCurrentLanguage()
+    Sub AboutShowsItsTextsInTheCurrentLanguageAndOpensItsLinks()
+        ' A stand-in xdg-open, first on PATH, writes down the URL that it is handed.
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evaludump-open-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim opener As String = IO.Path.Combine(dir, "xdg-open"), log As String = IO.Path.Combine(dir, "opened")
+        IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" >> " & log & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & opener).WaitForExit()
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & path)
         Dim form As DisplayEvaluDump = StartBehindCheck()
         Dim seen As New List(Of String)
-        Using boxes As New Boxes()
-            boxes.OnDialog = Sub(f)
-                                 Dim about As FormAbout = CType(f, FormAbout)
-                                 seen.Add(String.Join("|", about.Text, about.ButtonOK.Text, about.LabelFinancedBy.Text, about.LabelContact.Text))
-                                 about.ButtonOK.PerformClick()
-                             End Sub
-            form.ButtonAbout.PerformClick()
-            evalumain.setLanguage("ES")
-            form.ButtonAbout.PerformClick()
-        End Using
+        Try
+            Using boxes As New Boxes()
+                boxes.OnDialog = Sub(f)
+                                     Dim about As FormAbout = CType(f, FormAbout)
+                                     seen.Add(String.Join("|", about.Text, about.ButtonOK.Text, about.LabelFinancedBy.Text, about.LabelContact.Text))
+                                     For Each link As LinkLabel In {about.LinkLabel1, about.LinkLabel2}
+                                         Dim opened As Integer = If(IO.File.Exists(log), IO.File.ReadAllLines(log).Length, 0)
+                                         Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+                                         Dim limit As Date = Date.Now.AddSeconds(20)
+                                         While Date.Now < limit AndAlso Not (IO.File.Exists(log) AndAlso IO.File.ReadAllLines(log).Length > opened)
+                                             Threading.Thread.Sleep(10)
+                                         End While
+                                     Next
+                                     about.ButtonOK.PerformClick()
+                                 End Sub
+                form.ButtonAbout.PerformClick()
+                evalumain.setLanguage("ES")
+                form.ButtonAbout.PerformClick()
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
         Assert.Equal({"About|Close|Software financed by|Contact and Support",
                       "Acerca de|Cerrar|Software financiado por|Contacto y Soporte"}, seen.ToArray())
+        Assert.Equal({"mailto:nexfunc@soporte.example?subject=Contact ZenvodorFunc Author", "http://www.functools.example",
+                      "mailto:nexfunc@soporte.example?subject=Contactar con el autor de ZenvodorFunc", "http://www.functools.example"},
+                     IO.File.ReadAllLines(log))
     End Sub
 
     <Fact>
