@@ -2,11 +2,7 @@ Public Class HelpTests
 
     <Fact>
     Sub HelpOpensTheCurrentLanguagesHelpFile()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evaludump-help-" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(dir)
-        Dim viewer As String = IO.Path.Combine(dir, "viewer"), log As String = IO.Path.Combine(dir, "opened")
-        IO.File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$1"" >> " & log & vbLf)
-        Diagnostics.Process.Start("chmod", "+x " & viewer).WaitForExit()
+        Dim viewer As String = RecordingScript("viewer"), log As String = viewer & ".log"
         Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
         Try
             Dim form As DisplayEvaluDump = StartBehindCheck()

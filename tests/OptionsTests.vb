@@ -34,13 +34,9 @@ Public Class OptionsTests
     <Fact>
     Sub AboutShowsItsTextsInTheCurrentLanguageAndOpensItsLinks()
         ' A stand-in xdg-open, first on PATH, writes down the URL that it is handed.
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evaludump-open-" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(dir)
-        Dim opener As String = IO.Path.Combine(dir, "xdg-open"), log As String = IO.Path.Combine(dir, "opened")
-        IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" >> " & log & vbLf)
-        Diagnostics.Process.Start("chmod", "+x " & opener).WaitForExit()
+        Dim opener As String = RecordingScript("xdg-open"), log As String = opener & ".log"
         Dim path As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", dir & ":" & path)
+        Environment.SetEnvironmentVariable("PATH", IO.Path.GetDirectoryName(opener) & ":" & path)
         Dim form As DisplayEvaluDump = StartBehindCheck()
         Dim seen As New List(Of String)
         Try
@@ -48,15 +44,19 @@ Public Class OptionsTests
                 boxes.OnDialog = Sub(f)
                                      Dim about As FormAbout = CType(f, FormAbout)
                                      seen.Add(String.Join("|", about.Text, about.ButtonOK.Text, about.LabelFinancedBy.Text, about.LabelContact.Text))
-                                     For Each link As LinkLabel In {about.LinkLabel1, about.LinkLabel2}
-                                         Dim opened As Integer = If(IO.File.Exists(log), IO.File.ReadAllLines(log).Length, 0)
-                                         Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
-                                         Dim limit As Date = Date.Now.AddSeconds(20)
-                                         While Date.Now < limit AndAlso Not (IO.File.Exists(log) AndAlso IO.File.ReadAllLines(log).Length > opened)
-                                             Threading.Thread.Sleep(10)
-                                         End While
-                                     Next
-                                     about.ButtonOK.PerformClick()
+                                     Try
+                                         For Each link As LinkLabel In {about.LinkLabel1, about.LinkLabel2}
+                                             Dim opened As Integer = If(IO.File.Exists(log), IO.File.ReadAllLines(log).Length, 0)
+                                             Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+                                             ' Waits without pumping events, which would run this handler again.
+                                             Dim limit As Date = Date.Now.AddSeconds(20)
+                                             While Date.Now < limit AndAlso Not (IO.File.Exists(log) AndAlso IO.File.ReadAllLines(log).Length > opened)
+                                                 Threading.Thread.Sleep(10)
+                                             End While
+                                         Next
+                                     Finally
+                                         about.ButtonOK.PerformClick()
+                                     End Try
                                  End Sub
                 form.ButtonAbout.PerformClick()
                 evalumain.setLanguage("ES")

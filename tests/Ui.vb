@@ -125,4 +125,14 @@ Module FileDialogs
         Return path
     End Function
 
+    ''' <summary>An executable script, in a new folder, that appends its first argument to its own path and ".log".</summary>
+    Function RecordingScript(ByVal name As String) As String
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evaludump-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim script As String = IO.Path.Combine(dir, name)
+        IO.File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" >> " & script & ".log" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & script).WaitForExit()
+        Return script
+    End Function
+
 End Module
