@@ -57,10 +57,13 @@ Public Class DiskOper
   Dim i As Integer
   Dim to_save_list() As String
   Dim to_save_list_ok As Boolean 
+  Dim b_must_save As Boolean
   If b_work_expression Then
    list_box = list_box_work
+   b_must_save = _workExpressions.MustSave
   Else
    list_box = list_box_user
+   b_must_save = _userExpressions.MustSave
   End If
   Dim fd As StreamReader
   Try
@@ -101,6 +104,7 @@ Public Class DiskOper
      End If
     Next
     b_no_items = False ' ================ Ok
+    b_must_save = False
    End If
   Catch ex As Exception
    ' The list was already cleared when this flag is set, so the snapshot is loaded back before the
@@ -131,12 +135,12 @@ Public Class DiskOper
    End If
    Throw ex
   Finally
-   ' This runs on success and on failure. Even after a failed load, or a restore of the old
-   ' contents, the list is marked as not needing a save.
+   ' This runs on success and on failure. A loaded list needs no save; after a failed load, or a
+   ' restore of the old contents, the list keeps the flag it had before.
    If b_work_expression Then
-    _workExpressions.MustSave = False
+    _workExpressions.MustSave = b_must_save
    Else
-    _userExpressions.MustSave = False
+    _userExpressions.MustSave = b_must_save
    End If
    If Not fd Is Nothing Then
     fd.Close()
@@ -239,6 +243,8 @@ Public Class DiskOper
         save( list_box_work ,
        _workExpressions.FileName , 
        True )
+        ' A save-as dialog that was cancelled leaves the list unsaved, which counts as Cancel.
+        If _workExpressions.MustSave Then dialog_result = MsgBoxResult.Cancel
       End If
      End If
     End If 
@@ -252,6 +258,7 @@ Public Class DiskOper
        save( list_box_user , 
        _userExpressions.FileName , 
        False )
+       If _userExpressions.MustSave Then dialog_result = MsgBoxResult.Cancel
       End If
      End If
     End If
@@ -392,7 +399,7 @@ Public Class DerivativeData
       MsgBoxStyle.Information, MSG_TITLE)
     Return False
    End If ' Bad n parameter
-   If (_ng <> _ng) Then
+   If (_ng <> CDbl(_mainForm.TBLagrangeN.Text)) Then
     MsgBox(getStrError(enumEvalError.EVAL_ERROR_N_FLOAT), _
       MsgBoxStyle.Information, MSG_TITLE)
     Return False

@@ -73,6 +73,7 @@ Public Class FormAbout
             p.StartInfo.FileName = "xdg-open"
         End If
         p.Start()
+        p.Dispose()
     End Sub
 
     Private Sub FormAbout_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint

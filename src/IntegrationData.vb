@@ -41,8 +41,8 @@ Public Class IntegrationData
         Try
 
             ' CDbl and CInt throw on empty or non-numeric text, and the Catch reports that as a
-            ' message. CInt rounds, so "20.5" becomes 20. Fields parsed before a failing box or a
-            ' failed check keep their new values.
+            ' message. CInt rounds, so "20.5" becomes 20, which the N_FLOAT check below refuses.
+            ' Fields parsed before a failing box or a failed check keep their new values.
             _et = CDbl(evalumain._mainForm.TBTrapeE.Text)
             _es = CDbl(evalumain._mainForm.TBSimpsonE.Text)
             _eo = CDbl(evalumain._mainForm.TBRombergE.Text)
@@ -75,7 +75,7 @@ Public Class IntegrationData
                 Return False
             End If
 
-            If _mt <> _mt Or _ms <> _ms Or _mo <> _mo Or _no <> _no Then
+            If _mt <> CDbl(evalumain._mainForm.TBTrapeM.Text) Or _ms <> CDbl(evalumain._mainForm.TBSimpsonM.Text) Or _mo <> CDbl(evalumain._mainForm.TBRombergM.Text) Or _no <> CDbl(evalumain._mainForm.TBRombergN.Text) Then
                 MsgBox(EvalError.getStrError(EvalError.enumEvalError.EVAL_ERROR_N_FLOAT), MsgBoxStyle.Information, evalumain.MSG_TITLE)
                 Return False
             End If

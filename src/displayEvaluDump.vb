@@ -447,14 +447,15 @@ Public Class DisplayEvaluDump
 
 		Try
 
-			' User functions are checked before work expressions, and both share Respuesta. If
-			' a check throws, the message is shown, and the program still ends unless Cancel
-			' was returned.
+			' User functions are checked before work expressions, which are not asked about once
+			' Cancel is returned. If a check throws, the message is shown and the program keeps
+			' running, as after Cancel, so the unsaved list is not lost.
 			evalumain._diskOper.checkMustSave(enumExpression.IS_USER_FUNCTION, _bWorkOnExpressions, ListBoxWorkPack, ListBoxUserFuncs, Respuesta, True)
-			evalumain._diskOper.checkMustSave(enumExpression.IS_WORK_EXPRESSION, _bWorkOnExpressions, ListBoxWorkPack, ListBoxUserFuncs, Respuesta, True)
+			If Respuesta <> MsgBoxResult.Cancel Then evalumain._diskOper.checkMustSave(enumExpression.IS_WORK_EXPRESSION, _bWorkOnExpressions, ListBoxWorkPack, ListBoxUserFuncs, Respuesta, True)
 
 		Catch ex As Exception
 			MessageBox.Show(ex.Message, evalumain.MSG_TITLE)
+			Respuesta = MsgBoxResult.Cancel
 		End Try
 		If Respuesta <> MsgBoxResult.Cancel Then
 			' Any running evaluation is stopped before End terminates the process.

@@ -56,7 +56,7 @@ Public Class WorkExpression
     ''' </summary>
     Public Sub checkEdit(ByRef list_box As ListBox, ByVal expression As String)
         Try
-            checkOperation(list_box, expression)
+            checkOperation(list_box, expression, True)
             validateEditExpression(list_box, expression)
             _mustSave = True
         Catch e As Exception
@@ -127,9 +127,9 @@ Public Class WorkExpression
         End Set
     End Property
 
-    Private Sub checkOperation(ByRef list_box As ListBox, ByVal expression As String)
+    Private Sub checkOperation(ByRef list_box As ListBox, ByVal expression As String, Optional ByVal isEdit As Boolean = False)
         Try
-            checkNumExpressions(list_box)
+            If Not isEdit Then checkNumExpressions(list_box)
             checkExpressionSize(expression)
             checkSyntax(expression)
             If checkExpExists(list_box, expression) Then
@@ -141,8 +141,8 @@ Public Class WorkExpression
     End Sub
 
     Private Sub checkNumExpressions(ByRef list_box As ListBox)
-        ' Uses ">=" so the list holds at most MAX_WORK_EXPRESSIONS entries before another add or
-        ' edit is refused.
+        ' Uses ">=" so the list holds at most MAX_WORK_EXPRESSIONS entries before another add is
+        ' refused. An edit adds no entry, so it is not counted.
         If list_box.Items.Count >= evalumain.MAX_WORK_EXPRESSIONS Then
             Throw New Exception(EvalError.getStrError(EvalError.enumEvalError.EVAL_ERROR_MAX_LIMIT_NUM_EXPRESSIONS))
         End If
@@ -340,7 +340,7 @@ Public Class UserExpression
     ''' </summary>
     Public Sub checkEdit(ByRef list_box As ListBox, ByVal expression As String)
         Try
-            checkOperation(list_box, expression)
+            checkOperation(list_box, expression, True)
             validateEditExpression(list_box, expression)
             _mustSave = True
         Catch e As Exception
@@ -394,9 +394,9 @@ Public Class UserExpression
         End If
     End Sub
 
-    Private Sub checkOperation(ByRef list_box As ListBox, ByVal expression As String)
+    Private Sub checkOperation(ByRef list_box As ListBox, ByVal expression As String, Optional ByVal isEdit As Boolean = False)
         Try
-            checkNumExpressions(list_box)
+            If Not isEdit Then checkNumExpressions(list_box)
             checkExpressionSize(expression)
             checkSyntax(expression)
         Catch e As Exception

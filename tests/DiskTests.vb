@@ -35,11 +35,20 @@ Public Class DiskTests
     Sub LoadReplacesTheListAfterAskingAndKeepsItWhenTheFileIsInvalid()
         Dim form As DisplayEvaluDump = StartBehindCheck()
         Dim saved As String = TempFile(), invalid As String = TempFile("7+7", "a;b")
-        Dim path As String = saved
+        Dim path As String = Nothing, dialogs As Integer = 0
         AddItem(form, "5*5")
         AddItem(form, "6+1")
-        Using boxes As New Boxes(DialogResult.Cancel, DialogResult.No)
-            boxes.OnDialog = Sub(f) Choose(f, path)
+        Using boxes As New Boxes(DialogResult.Yes, DialogResult.Cancel, DialogResult.No)
+            boxes.OnDialog = Sub(f)
+                                 dialogs += 1
+                                 If path Is Nothing Then f.DialogResult = DialogResult.Cancel Else Choose(f, path)
+                             End Sub
+            ' Yes, then Cancel in the save-as dialog: nothing is saved, so nothing is loaded.
+            form.ButtonLoad.PerformClick()
+            Assert.Equal(1, dialogs)
+            Assert.True(evalumain._workExpressions.MustSave)
+
+            path = saved
             form.ButtonSaveAs.PerformClick()
             AddItem(form, "1+1")
 
@@ -52,6 +61,7 @@ Public Class DiskTests
             path = invalid
             form.ButtonLoad.PerformClick()
             Assert.Equal({"The expressions list has been modified. Save changes?",
+                          "The expressions list has been modified. Save changes?",
                           "The expressions list has been modified. Save changes?",
                           "Cannot open file. Syntax error or invalid contents"}, boxes.Texts.ToArray())
         End Using
@@ -81,13 +91,27 @@ Public Class DiskTests
     Sub ExitAsksToSaveEachModifiedListAndCancelKeepsRunning()
         Dim form As DisplayEvaluDump = StartBehindCheck()
         Dim users As String = TempFile("f(x)=x")
-        Using boxes As New Boxes(DialogResult.Yes, DialogResult.Cancel)
+        Using boxes As New Boxes(DialogResult.Cancel)
             boxes.OnDialog = Sub(f) Choose(f, users)
             form.RBSelectUserFunction.Checked = True
             form.ButtonLoad.PerformClick()
             AddItem(form, "k=1")
             form.RBSelectExpression.Checked = True
             AddItem(form, "1+1")
+            ' Cancel at the first question asks nothing more.
+            form.ButtonExit.PerformClick()
+            Assert.Equal({"The list of user functions has been modified. Save changes?"}, boxes.Texts.ToArray())
+        End Using
+        ' A save that fails shows its error and keeps running.
+        IO.File.Delete(users)
+        IO.Directory.CreateDirectory(users)
+        Using boxes As New Boxes(DialogResult.Yes)
+            form.ButtonExit.PerformClick()
+            Assert.Equal(2, boxes.Texts.Count)
+        End Using
+        IO.Directory.Delete(users)
+        Using boxes As New Boxes(DialogResult.Yes, DialogResult.Cancel)
+            boxes.OnDialog = Sub(f) Choose(f, users)
             ' Yes saves the functions to their file; the expressions are still asked about.
             form.ButtonExit.PerformClick()
             Assert.Equal({"The list of user functions has been modified. Save changes?",
