@@ -111,7 +111,6 @@ Public Class DiskTests
         End Using
         IO.Directory.Delete(users)
         Using boxes As New Boxes(DialogResult.Yes, DialogResult.Cancel)
-            boxes.OnDialog = Sub(f) Choose(f, users)
             ' Yes saves the functions to their file; the expressions are still asked about.
             form.ButtonExit.PerformClick()
             Assert.Equal({"The list of user functions has been modified. Save changes?",
