@@ -407,16 +407,16 @@ Public Class DerivativeData
    ' Sets derivative method
    If _mainForm.RBCentralDifference.Checked Then
     ' Central difference and Ridders take no point count, so 0.0 is passed for it.
-    RdxAPI.rxSetDerivativeMethod( _
-        RdxAPI.enumDerivativeMethod.DERIVATIVE_CENTER_POINT, _
+    rdxapi.rxSetDerivativeMethod( _
+        rdxapi.enumDerivativeMethod.DERIVATIVE_CENTER_POINT, _
         _hc, 0.0)
    ElseIf _mainForm.RBRidders.Checked Then
-    RdxAPI.rxSetDerivativeMethod( _
-        RdxAPI.enumDerivativeMethod.DERIVATIVE_RIDDERS, _
+    rdxapi.rxSetDerivativeMethod( _
+        rdxapi.enumDerivativeMethod.DERIVATIVE_RIDDERS, _
         _hr, 0.0)
    Else
-    RdxAPI.rxSetDerivativeMethod( _
-        RdxAPI.enumDerivativeMethod.DERIVATIVE_LAGRANGE, _
+    rdxapi.rxSetDerivativeMethod( _
+        rdxapi.enumDerivativeMethod.DERIVATIVE_LAGRANGE, _
         _hg, _ng)
    End If
   Catch ex As Exception
@@ -432,14 +432,14 @@ End Class
 #Region "BuiltInMng"
  Public Class BuiltInMng
  
- Private _numBulitInTypes() As BuiltInGroup = Nothing
+ Private _builtInGroups() As BuiltInGroup = Nothing
    
  Public Function getBuiltInGroup( index As Integer ) As BuiltInGroup
  '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
   If index < 0 Or index >= NUM_BUILTIN_TYPES
    Throw new Exception( getInternalError( 300 ) )
   End If
-  Return _numBulitInTypes( index )
+  Return _builtInGroups( index )
  End Function
 
  Private Function myByteArrayToString( ByRef buff() As Byte ) As String
@@ -461,37 +461,37 @@ End Class
 
  Public Sub build()
  '+++++++++++++++++
-  If _numBulitInTypes IsNot Nothing
+  If _builtInGroups IsNot Nothing
   '++++++++++++++++++++++++++++++++++++++ Already builded 
-   System.Array.Clear( _numBulitInTypes, 0, NUM_BUILTIN_TYPES )
-   _numBulitInTypes = nothing
+   System.Array.Clear( _builtInGroups, 0, NUM_BUILTIN_TYPES )
+   _builtInGroups = nothing
   End If
   ' This makes NUM_BUILTIN_TYPES + 1 slots. The sort loop below visits indices 0 to
   ' NUM_BUILTIN_TYPES - 1, and every one of them must be filled here or sortGroup fails on
   ' Nothing.
-  ReDim _numBulitInTypes( NUM_BUILTIN_TYPES )
-  _numBulitInTypes( 0 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(0) )
-  _numBulitInTypes( 1 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(1) )
-  _numBulitInTypes( 2 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(2) )
-  _numBulitInTypes( 3 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(3) )
-  _numBulitInTypes( 4 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(4) )
-  _numBulitInTypes( 5 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(5) )
-  _numBulitInTypes( 6 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(6) )
+  ReDim _builtInGroups( NUM_BUILTIN_TYPES )
+  _builtInGroups( 0 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(0) )
+  _builtInGroups( 1 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(1) )
+  _builtInGroups( 2 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(2) )
+  _builtInGroups( 3 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(3) )
+  _builtInGroups( 4 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(4) )
+  _builtInGroups( 5 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(5) )
+  _builtInGroups( 6 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(6) )
   
   Dim func_id(),const_id(),const_help_id(),func_help_id() As Byte
   Dim i, j, nfunc, nconst As Integer
 
   '++++++++++++++++++++++++++++++++++++++++++++++ Functions
-  nfunc = RdxAPI.rxGetNumBuiltInFunctions()
+  nfunc = rdxapi.rxGetNumBuiltInFunctions()
   ' The array holds nfunc + 1 slots, and only the first nfunc are allocated. Each entry is created
   ' before the native call fills it in.
-  Dim func_list( nfunc ) As RdxAPI.DUO_FUNC_LIST 
+  Dim func_list( nfunc ) As rdxapi.DUO_FUNC_LIST 
  
   For i = 0 To nfunc - 1
-   func_list( i ) = New RdxAPI.DUO_FUNC_LIST( MAX_BUILTIN_FUNCTION )
+   func_list( i ) = New rdxapi.DUO_FUNC_LIST( MAX_BUILTIN_FUNCTION )
   Next
   
-  RdxAPI.rxGetBuiltInFunctions( func_list )
+  rdxapi.rxGetBuiltInFunctions( func_list )
   ' func_id gets MAX_BUILTIN_FUNCTION + 1 bytes, but only MAX_BUILTIN_FUNCTION are copied in. The
   ' last byte stays zero, so myByteArrayToString always finds a terminator, even though the
   ' buffers are reused for every entry.
@@ -508,13 +508,13 @@ End Class
   Next
   
   '++++++++++++++++++++++++++++++++++++++++++++++ Constants
-  nconst = RdxAPI.rxGetNumBuiltInConstants()
-  Dim const_list( nconst ) As RdxAPI.DUO_CONSTANTS_LIST 
+  nconst = rdxapi.rxGetNumBuiltInConstants()
+  Dim const_list( nconst ) As rdxapi.DUO_CONSTANTS_LIST 
   For i = 0 To nconst - 1
-   const_list( i ) = New RdxAPI.DUO_CONSTANTS_LIST( MAX_BUILTIN_FUNCTION )
+   const_list( i ) = New rdxapi.DUO_CONSTANTS_LIST( MAX_BUILTIN_FUNCTION )
   Next
   
-  RdxAPI.rxGetBuiltInConstants( const_list )
+  rdxapi.rxGetBuiltInConstants( const_list )
   ReDim const_id( MAX_BUILTIN_CONSTANT )
   ReDim const_help_id( MAX_BUILTIN_HELP_CONSTANT )
   
@@ -528,7 +528,7 @@ End Class
   Next
   
   For j = 0 To NUM_BUILTIN_TYPES - 1
-   _numBulitInTypes( j ).sortGroup()
+   _builtInGroups( j ).sortGroup()
   Next ' Sort function by alphabetical order
  End Sub
 
@@ -540,7 +540,7 @@ End Class
   If gui_id < 0 Then
    Throw New Exception( getInternalError( 301 ) )
   End If
-  _numBulitInTypes( gui_id ).add( id, description ) 
+  _builtInGroups( gui_id ).add( id, description ) 
  End Sub
 
  Private Function getGuiType( parser_type As Integer ) As Integer
@@ -657,7 +657,7 @@ End Class
   Public Function CompareTo(obj As Object) As Integer _
         Implements System.IComparable.CompareTo
   ' This throws if obj is not a BuiltInData.
-  Return _expression.CompareTo( CType(obj , BuiltinData).getExpression() )
+  Return _expression.CompareTo( CType(obj , BuiltInData).getExpression() )
   End Function 
  End Class
 #End Region

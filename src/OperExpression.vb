@@ -54,7 +54,7 @@ Public Class OperExpression
         ' Checked first because SelectedIndex is -1 for an empty list too, and the empty-list
         ' warning is the more specific one.
         If list_box.Items.Count = 0 Then
-            Throw New Exception(EvalError.getStrError(EvalError.enumEvalError.EVAL_WARNING_EMPTY_LITBOX))
+            Throw New Exception(EvalError.getStrError(EvalError.enumEvalError.EVAL_WARNING_EMPTY_LISTBOX))
         ElseIf list_box.SelectedIndex < 0 Then
             Throw New Exception(EvalError.getStrError(EvalError.enumEvalError.EVAL_WARNING_MUST_SELECT_ITEM))
         End If

@@ -1101,7 +1101,7 @@ Module ZenvodorLang
     Public Const EVAL_ERROR_CANNOT_LOAD_FILE_SP As String = "No puedo abrir fichero. Error de sintáxis o contenido inválido"
     Public Const EVAL_WARNING_EXPLIST_MODIFIED_SP As String = "La lista de expresiones de trabajo ha sido modificada. ¿Guardar cambios?"
     Public Const EVAL_WARNING_USERLIST_MODIFIED_SP As String = "La lista de funciones de usuario ha sido modificada. ¿Guardar cambios?"
-    Public Const EVAL_WARNING_EMPTY_LITBOX_SP As String = "Lista de expresiones o funciones vacía"
+    Public Const EVAL_WARNING_EMPTY_LISTBOX_SP As String = "Lista de expresiones o funciones vacía"
     Public Const EVAL_WARNING_MUST_SELECT_ITEM_SP As String = "Por favor, seleccionar un elemento de la lista"
 
     Public Const EVAL_ERROR_MISSING_EQUAL_SP As String = "Error de sintáxis en función de usuario. Falta el símbolo '='"
@@ -1130,7 +1130,7 @@ Module ZenvodorLang
     Public Const EVAL_ERROR_CANNOT_LOAD_FILE_EN As String = "Cannot open file. Syntax error or invalid contents"
     Public Const EVAL_WARNING_EXPLIST_MODIFIED_EN As String = "The expressions list has been modified. Save changes?"
     Public Const EVAL_WARNING_USERLIST_MODIFIED_EN As String = "The list of user functions has been modified. Save changes?"
-    Public Const EVAL_WARNING_EMPTY_LITBOX_EN As String = "The expressions or functions list is empty"
+    Public Const EVAL_WARNING_EMPTY_LISTBOX_EN As String = "The expressions or functions list is empty"
     Public Const EVAL_WARNING_MUST_SELECT_ITEM_EN As String = "Please select an item from the list"
 
     Public Const EVAL_ERROR_MISSING_EQUAL_EN As String = "Syntax error in user function. Symbol '=' missing"

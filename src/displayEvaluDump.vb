@@ -27,7 +27,7 @@ Public Class DisplayEvaluDump
 	''' Selecting index 0 fills the function list through SelectedIndexChanged. This needs at
 	''' least one group, because selecting index 0 on an empty list throws.
 	''' </summary>
-	Private Sub fillListBoxBultInTypes()
+	Private Sub fillListBoxBuiltInTypes()
 		Dim bg As BuiltInGroup
 
 		ListBoxBuiltInTypes.Items.Clear()
@@ -49,7 +49,7 @@ Public Class DisplayEvaluDump
 		Text = evalumain.MSG_TITLE & " " & evalumain.getLanguageString()
 		ZenvodorLang.fillGUI(Me)
 		evalumain._builtInMng.build()
-		fillListBoxBultInTypes()
+		fillListBoxBuiltInTypes()
 
 	End Sub
 
@@ -94,7 +94,7 @@ Public Class DisplayEvaluDump
 			TextBoxResult.Text = formatNumber(_resultEval)
 			TextBoxInputExpression.Focus()
 			_isCalculating = False
-			updatePirctureCalculating()
+			updatePictureCalculating()
 
 		Catch ex As Exception
 			Throw ex
@@ -311,7 +311,7 @@ Public Class DisplayEvaluDump
 
 			' With no selection, the user gets a warning and nothing is inserted.
 			If ListBoxUserFuncs.SelectedIndex < 0 Then
-				MsgBox(EvalError.getStrError(EvalError.enumEvalError.EVAL_WARNING_EMPTY_LITBOX), vbExclamation Or vbOKOnly, evalumain.MSG_TITLE)
+				MsgBox(EvalError.getStrError(EvalError.enumEvalError.EVAL_WARNING_EMPTY_LISTBOX), vbExclamation Or vbOKOnly, evalumain.MSG_TITLE)
 				Exit Sub
 			End If
 
@@ -342,7 +342,7 @@ Public Class DisplayEvaluDump
 	''' Load, Save, Save As and Language are disabled while an evaluation runs. The button text
 	''' changes only for "ES" and "EN"; any other language code leaves it as it was.
 	''' </summary>
-	Private Sub updatePirctureCalculating()
+	Private Sub updatePictureCalculating()
 
 		If _isCalculating = False Then
 			PictureCalculating.BackColor = Color.Green
@@ -384,13 +384,13 @@ Public Class DisplayEvaluDump
 				evalumain._operExpressions.checkItemIsSelected(ListBoxWorkPack)
 				evalumain._workExpressions.evaluate(ListBoxWorkPack)
 				_isCalculating = True
-				updatePirctureCalculating()
+				updatePictureCalculating()
 			Else
 				' The flag is cleared before the stop request. The finishing callback clears
 				' it again and repaints.
 				_isCalculating = False
 				rdxapi.rxStopEvaluation()
-				updatePirctureCalculating()
+				updatePictureCalculating()
 			End If
 		Catch ex As Exception
 			MsgBox(ex.Message, vbInformation Or vbOKOnly, evalumain.MSG_TITLE)
@@ -837,7 +837,7 @@ Public Class DisplayEvaluDump
 		' Runs on success and on error alike, so the Calculate button and the indicator always
 		' return to the idle state.
 		_isCalculating = False
-		updatePirctureCalculating()
+		updatePictureCalculating()
 
 	End Sub
 

@@ -16,7 +16,7 @@ Public Enum enumEvalError
     EVAL_ERROR_CANNOT_LOAD_FILE
     EVAL_WARNING_EXPLIST_MODIFIED
     EVAL_WARNING_USERLIST_MODIFIED
-    EVAL_WARNING_EMPTY_LITBOX
+    EVAL_WARNING_EMPTY_LISTBOX
     EVAL_WARNING_MUST_SELECT_ITEM
     EVAL_ERROR_MISSING_EQUAL
     EVAL_ERROR_EMPTY_FUNCTION
@@ -69,7 +69,7 @@ Public Function getStrError(ByVal error_code As enumEvalError) As String
     Case enumEvalError.EVAL_WARNING_USERLIST_MODIFIED
         If isLanguage("ES") Then message = "La lista de funciones de usuario ha sido modificada. ¿Guardar cambios?"
         If isLanguage("EN") Then message = "The list of user functions has been modified. Save changes?"
-    Case enumEvalError.EVAL_WARNING_EMPTY_LITBOX
+    Case enumEvalError.EVAL_WARNING_EMPTY_LISTBOX
         If isLanguage("ES") Then message = "Lista de expresiones o funciones vacía"
         If isLanguage("EN") Then message = "The expressions or functions list is empty"
     Case enumEvalError.EVAL_WARNING_MUST_SELECT_ITEM
