@@ -470,13 +470,13 @@ End Class
   ' NUM_BUILTIN_TYPES - 1, and every one of them must be filled here or sortGroup fails on
   ' Nothing.
   ReDim _builtInGroups( NUM_BUILTIN_TYPES )
-  _builtInGroups( 0 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(0) )
-  _builtInGroups( 1 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(1) )
-  _builtInGroups( 2 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(2) )
-  _builtInGroups( 3 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(3) )
-  _builtInGroups( 4 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(4) )
-  _builtInGroups( 5 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(5) )
-  _builtInGroups( 6 ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory(6) )
+  _builtInGroups( CATEGORY_TRIGONOMETRY ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory( CATEGORY_TRIGONOMETRY ) )
+  _builtInGroups( CATEGORY_HYPERBOLIC ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory( CATEGORY_HYPERBOLIC ) )
+  _builtInGroups( CATEGORY_EXPONENTIAL ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory( CATEGORY_EXPONENTIAL ) )
+  _builtInGroups( CATEGORY_GAMMA ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory( CATEGORY_GAMMA ) )
+  _builtInGroups( CATEGORY_INTEGRAL ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory( CATEGORY_INTEGRAL ) )
+  _builtInGroups( CATEGORY_OTHERS ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory( CATEGORY_OTHERS ) )
+  _builtInGroups( CATEGORY_CONSTANTS ) = New BuiltInGroup( ZenvodorLang.getLangNativeCategory( CATEGORY_CONSTANTS ) )
   
   Dim func_id(),const_id(),const_help_id(),func_help_id() As Byte
   Dim i, j, nfunc, nconst As Integer
@@ -548,19 +548,19 @@ End Class
   ' -1, and add then throws internal error 301.
   Select Case parser_type
    Case 1:
-    Return 0 
+    Return CATEGORY_TRIGONOMETRY
    Case 2:
-    Return 1
+    Return CATEGORY_HYPERBOLIC
    Case 3
-    Return 2
+    Return CATEGORY_EXPONENTIAL
    Case 4:
-    Return 3
+    Return CATEGORY_GAMMA
    Case 5
-    Return 4
+    Return CATEGORY_INTEGRAL
    Case 6 
-    Return 5
+    Return CATEGORY_OTHERS
    Case CONSTANT_TYPE_ID
-    Return 6
+    Return CATEGORY_CONSTANTS
    Case Else:
     Return -1
   End Select
@@ -619,9 +619,9 @@ Public Class BuiltInGroup
  End Function
 
  Public Function constantsGroup As boolean
-  ' This matches only while Id still equals the name that getLangNativeCategory(6) gave when build
-  ' ran.
-  Return ( Id.Equals( ZenvodorLang.getLangNativeCategory( 6 ) ) )
+  ' This matches only while Id still equals the name that getLangNativeCategory(CATEGORY_CONSTANTS)
+  ' gave when build ran.
+  Return ( Id.Equals( ZenvodorLang.getLangNativeCategory( CATEGORY_CONSTANTS ) ) )
  End Function
 
 End Class

@@ -309,7 +309,7 @@ Module ZenvodorLang
     Function getLangNativeCategory(ByVal code As Integer) As String
         Select Case code
 
-            Case 0   ' Trigonometric
+            Case CATEGORY_TRIGONOMETRY
                 ' ES is tested before EN in every case here and in getLangNativeDesc. When the
                 ' language is neither, the If ends without returning, and control leaves the
                 ' Select for the final Return.
@@ -319,42 +319,42 @@ Module ZenvodorLang
                     Return GROUP_TRIGONOMETRY_EN
                 End If
 
-            Case 1   ' Hyperbolic
+            Case CATEGORY_HYPERBOLIC
                 If isLanguage("ES") Then
                     Return GROUP_HYPERBOLIC_SP
                 ElseIf isLanguage("EN") Then
                     Return GROUP_HYPERBOLIC_EN
                 End If
 
-            Case 2   ' Exponential
+            Case CATEGORY_EXPONENTIAL
                 If isLanguage("ES") Then
                     Return GROUP_EXPONENTIAL_SP
                 ElseIf isLanguage("EN") Then
                     Return GROUP_EXPONENTIAL_EN
                 End If
 
-            Case 3   ' Gamma
+            Case CATEGORY_GAMMA
                 If isLanguage("ES") Then
                     Return GROUP_GAMMA_SP
                 ElseIf isLanguage("EN") Then
                     Return GROUP_GAMMA_EN
                 End If
 
-            Case 4   ' Integral
+            Case CATEGORY_INTEGRAL
                 If isLanguage("ES") Then
                     Return GROUP_INTEGRAL_SP
                 ElseIf isLanguage("EN") Then
                     Return GROUP_INTEGRAL_EN
                 End If
 
-            Case 5   ' Others
+            Case CATEGORY_OTHERS
                 If isLanguage("ES") Then
                     Return GROUP_OTHERS_SP
                 ElseIf isLanguage("EN") Then
                     Return GROUP_OTHERS_EN
                 End If
 
-            Case 6   '  Constants
+            Case CATEGORY_CONSTANTS
                 If isLanguage("ES") Then
                     Return GROUP_CONSTANTS_SP
                 ElseIf isLanguage("EN") Then

@@ -248,7 +248,7 @@ Public Class DisplayEvaluDump
 			' The second argument is False only for the constants group.
 			evalumain._operExpressions.editorInsertString(sExpression, Not bg.constantsGroup(), TextBoxInputExpression)
 		Catch ex As Exception
-			Dim sz As String = ex.Message & Chr(13) & Chr(10) & EvalError.getInternalError(100)
+			Dim sz As String = ex.Message & vbCrLf & EvalError.getInternalError(100)
 			MsgBox(sz, vbOKOnly Or vbExclamation, evalumain.MSG_TITLE)
 		End Try
 
@@ -267,9 +267,9 @@ Public Class DisplayEvaluDump
 	End Sub
 
 	''' <summary>
-	''' The id is the text before the first "=" for type 1, or before the first "(" for type 2,
-	''' where is_a_func is also set. InStr is 1-based. For example, in "k=2.5" InStr gives 2 and
-	''' Substring(0, 1) gives "k". In "f(x)=x^2" the id is "f". Type 0 throws.
+	''' The id is the text before the first "=" for TYPE_CONSTANT, or before the first "(" for
+	''' TYPE_FUNCTION, where is_a_func is also set. InStr is 1-based. For example, in "k=2.5" InStr
+	''' gives 2 and Substring(0, 1) gives "k". In "f(x)=x^2" the id is "f". TYPE_NULL throws.
 	''' </summary>
 	Private Function getUserFunctionId(ByVal expression As String, ByRef is_a_func As Boolean) As String
 		Dim ff As Integer
@@ -280,15 +280,15 @@ Public Class DisplayEvaluDump
 		type_exp = evalumain._userExpressions.getExpressionType(expression)
 		is_a_func = False
 		Select Case type_exp
-			Case 0
+			Case enumUserExpType.TYPE_NULL
 				Throw New Exception(EvalError.getInternalError(101))
-			Case 1
+			Case enumUserExpType.TYPE_CONSTANT
 				gg = InStr(expression, "=")
 				If gg = 0 Then
 					Throw New Exception(EvalError.getInternalError(102))
 				End If
 				Return expression.Substring(0, gg - 1)
-			Case 2
+			Case enumUserExpType.TYPE_FUNCTION
 				ff = InStr(expression, "(")
 				If ff = 0 Then
 					Throw New Exception(EvalError.getInternalError(103))
@@ -322,7 +322,7 @@ Public Class DisplayEvaluDump
 			evalumain._operExpressions.editorInsertString(idFunc, bFunc, TextBoxInputExpression)
 
 		Catch ex As Exception
-			Dim sz As String = ex.Message & Chr(13) & Chr(10) & EvalError.getInternalError(104)
+			Dim sz As String = ex.Message & vbCrLf & EvalError.getInternalError(104)
 			MsgBox(sz, vbOKOnly Or vbExclamation, evalumain.MSG_TITLE)
 		End Try
 
@@ -799,7 +799,7 @@ Public Class DisplayEvaluDump
 	End Sub
 
 	''' <summary>
-	''' Called when the evaluator finishes. Code 3 is handled apart from the error enum: the
+	''' Called when the evaluator finishes. ERR_EVALUATOR_ABORTED is handled apart: the
 	''' result is set to -1 and no value is read back. Any other code that is not ERR_NO_ERROR
 	''' becomes an exception with the parser's message.
 	''' </summary>
@@ -808,7 +808,7 @@ Public Class DisplayEvaluDump
 		Dim sVarName As String
 
 		Try
-			If err_code = 3 Then
+			If err_code = rdxapi.enumCodeError.ERR_EVALUATOR_ABORTED Then
 				_resultEval = -1.0#
 			Else
 				Dim codeError As rdxapi.enumCodeError = CType(err_code, rdxapi.enumCodeError)
