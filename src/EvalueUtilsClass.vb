@@ -601,8 +601,7 @@ Public Class BuiltInGroup
   If index < 0 Or index >= _data.Count 
    Throw New Exception( getInternalError( 200 ) )
   End If
-  Dim temp As BuiltInData = CType( _data.Item( index ), BuiltInData ) 
-  Return temp.getExpression()
+  Return CType( _data.Item( index ), BuiltInData ).getExpression()
  End Function
 
  Public Function getDescription( index As Integer ) As String
@@ -610,8 +609,7 @@ Public Class BuiltInGroup
   If index < 0 Or index >= _data.Count 
    Throw New Exception( getInternalError( 200 ) )
   End If
-  Dim temp As BuiltInData = CType( _data.Item( index ), BuiltInData ) 
-  Return temp.getDescription()
+  Return CType( _data.Item( index ), BuiltInData ).getDescription()
  End Function
 
  Public Function getNumItems As Integer

@@ -146,8 +146,6 @@ Public Class DisplayEvaluDump
 
 		End With
 
-		Dim lb As System.Windows.Forms.ListBox = getListBox()
-
 	End Sub
 
 	Private Sub ButtonAddWorkFunc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAddWorkFunc.Click
@@ -274,7 +272,6 @@ Public Class DisplayEvaluDump
 	Private Function getUserFunctionId(ByVal expression As String, ByRef is_a_func As Boolean) As String
 		Dim ff As Integer
 		Dim gg As Integer
-		Dim c2Expression As String
 		Dim type_exp As Integer
 
 		type_exp = evalumain._userExpressions.getExpressionType(expression)
@@ -296,7 +293,7 @@ Public Class DisplayEvaluDump
 				is_a_func = True
 				Return expression.Substring(0, ff - 1)
 			Case Else
-				Return c2Expression
+				Return Nothing
 		End Select
 
 	End Function
@@ -333,9 +330,7 @@ Public Class DisplayEvaluDump
 	''' example, 3,5 becomes "3.5".
 	''' </summary>
 	Private Function formatNumber(ByVal num As Double) As String
-		Dim sNum As String
-		sNum = num.ToString("G")
-		Return Replace(sNum, ",", ".")
+		Return Replace(num.ToString("G"), ",", ".")
 	End Function
 
 	''' <summary>

@@ -173,7 +173,7 @@ Public Class WorkExpression
     ''' </summary>
     Private Function generateExpressionId() As String
         _counterExpressionId += 1
-        Return (_baseExpressionId & CType(_counterExpressionId, String))
+        Return (_baseExpressionId & _counterExpressionId)
     End Function
 
     Private Function checkExpExists(ByRef list_box As ListBox, ByVal exp_predicate As String) As Boolean
@@ -449,7 +449,6 @@ Public Class UserExpression
     ''' both ID and DEFINITION are "k" and PREDICATE is "3".
     ''' </summary>
     Private Function getExpPart(ByVal full_expression As String, ByVal part As enumExpPart) As String
-        Dim ret As String
         Dim expType As Integer
         Dim s() As String = Split(full_expression, "=", -1)
         If s.Length <> 2 Then
@@ -485,7 +484,7 @@ Public Class UserExpression
                     End If
                 End If
             Case Else
-                Return ret
+                Return Nothing
         End Select
     End Function
 
@@ -543,7 +542,6 @@ Public Class UserExpression
             ' read back from the displayed text.
             Dim full_expression As String = CType(list_box.SelectedItem, String)
             Dim idExp As String = getExpPart(full_expression, enumExpPart.EXP_PART_ID)
-            Dim predExp As String = getExpPart(full_expression, enumExpPart.EXP_PART_PREDICATE)
             Dim expType As Integer = getExpressionType(full_expression)
             Dim err As rdxapi.enumCodeError
             Select Case expType

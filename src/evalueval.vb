@@ -43,7 +43,7 @@ End Enum
 ''' current language. For example, 7 gives "Internal Error. Code &lt;ITE-7&gt;".
 ''' </summary>
 Public Function getInternalError(ByVal error_code As Integer) As String
-    Return ("Internal Error. Code <ITE-" & CStr(error_code) & ">")
+    Return ("Internal Error. Code <ITE-" & error_code & ">")
 End Function
 ''' <summary>
 ''' This maps the module's own codes to a message in the current language. The Select covers every
@@ -146,7 +146,7 @@ Public Function getStrParserError(ByVal parser_code As rdxapi.enumCodeError) As 
     ' This builds "<prefix> 0x<hex>. <text>" for a parser code from rdxapi. Cases are matched by
     ' rdxapi member name, so the mapping follows rdxapi's numbering. A code added there without a
     ' Case here is reported as unclassified.
-    Dim message_out, message_in As String
+    Dim message_in As String
 
     Select Case parser_code
 
@@ -473,9 +473,8 @@ Public Function getStrParserError(ByVal parser_code As rdxapi.enumCodeError) As 
     If (isLanguage("ES")) Then Return "Código de error " & str_hex_errorcode & ". " & message_in
     If (isLanguage("EN")) Then Return "Error code " & str_hex_errorcode & ". " & message_in
 
-    ' This line is reached only when neither language test holds. The result is then Nothing,
-    ' since message_out holds no value by this point.
-    getStrParserError = message_out
+    ' This line is reached only when neither language test holds. The result is then Nothing.
+    Return Nothing
 
 End Function
 End Module

@@ -114,12 +114,8 @@ Module evalumain
 
     Public Function SuperTrim(ByVal str As String) As String
 
-        Dim output_string As String
-
         ' Removes every space, inside as well as at the ends: " a b " gives "ab".
-        output_string = Replace(str, " ", "")
-
-        Return output_string
+        Return Replace(str, " ", "")
 
     End Function
 
@@ -143,7 +139,7 @@ Module evalumain
         s = d.ToString()
         ' Formats 0.5 in the current culture, e.g. "0.5" or "0,5", and takes the second character
         ' as the separator.
-        getDecimalSeparator = CStr(Mid(s, 2, 1))
+        getDecimalSeparator = Mid(s, 2, 1)
 
     End Function
 
