@@ -270,8 +270,8 @@ Public Class DisplayEvaluDump
 	''' gives 2 and Substring(0, 1) gives "k". In "f(x)=x^2" the id is "f". TYPE_NULL throws.
 	''' </summary>
 	Private Function getUserFunctionId(ByVal expression As String, ByRef is_a_func As Boolean) As String
-		Dim ff As Integer
-		Dim gg As Integer
+		Dim parenthesisPos As Integer
+		Dim equalPos As Integer
 		Dim type_exp As Integer
 
 		type_exp = evalumain._userExpressions.getExpressionType(expression)
@@ -280,18 +280,18 @@ Public Class DisplayEvaluDump
 			Case enumUserExpType.TYPE_NULL
 				Throw New Exception(EvalError.getInternalError(101))
 			Case enumUserExpType.TYPE_CONSTANT
-				gg = InStr(expression, "=")
-				If gg = 0 Then
+				equalPos = InStr(expression, "=")
+				If equalPos = 0 Then
 					Throw New Exception(EvalError.getInternalError(102))
 				End If
-				Return expression.Substring(0, gg - 1)
+				Return expression.Substring(0, equalPos - 1)
 			Case enumUserExpType.TYPE_FUNCTION
-				ff = InStr(expression, "(")
-				If ff = 0 Then
+				parenthesisPos = InStr(expression, "(")
+				If parenthesisPos = 0 Then
 					Throw New Exception(EvalError.getInternalError(103))
 				End If
 				is_a_func = True
-				Return expression.Substring(0, ff - 1)
+				Return expression.Substring(0, parenthesisPos - 1)
 			Case Else
 				Return Nothing
 		End Select
